@@ -59,7 +59,7 @@ Public Class mainfrm
         While keybox.Text.EndsWith(" ")
             keybox.Text = Mid(keybox.Text, 1, keybox.Text.Length - 1)
         End While
-        Dim checkedkey As String = check.a(keybox.Text)
+        Dim checkedkey As String = check.check(keybox.Text)
         If checkedkey = "valid-full-new" Then
             'checks if full is valid
             'checks if full is already used

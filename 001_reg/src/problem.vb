@@ -92,9 +92,9 @@ Public Class problem
     Private Sub wb_DocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles wb.DocumentCompleted
         ' The page title carries the server's answer. Any other title, such as an error page, is
         ' reported as a connection failure.
-        If wb.DocumentTitle = "OK" Then
+        If wb.Document.Title = "OK" Then
             MsgBox("Thank you, your problem has been sent to ElriRel", MsgBoxStyle.Information, "")
-        ElseIf wb.DocumentTitle = "FAIL" Then
+        ElseIf wb.Document.Title = "FAIL" Then
             MsgBox("Error, your problem couldn’t be sent.", MsgBoxStyle.Critical, "")
         Else
             MsgBox("Error, " + main.displayname + " couldn’t connect to the ElriRel server", MsgBoxStyle.Critical, "")
