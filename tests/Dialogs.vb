@@ -17,10 +17,11 @@ Public Class Dialogs
     Private WithEvents timer As New Timer With {.Interval = 50, .Enabled = True}
 
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
-        handled.RemoveAll(Function(f) f.IsDisposed OrElse Not f.Visible)
         For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not form.Modal OrElse Not form.Visible OrElse handled.Contains(form) Then Continue For
             handled.Add(form)
+            RemoveHandler form.VisibleChanged, AddressOf Forget
+            AddHandler form.VisibleChanged, AddressOf Forget
             Dim text As Reflection.FieldInfo = form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(form)))
@@ -37,6 +38,11 @@ Public Class Dialogs
                                  End Sub)
             End If
         Next
+    End Sub
+
+    ''' <summary>A window that is hidden is answered again when it is shown again, as Dialog1 is.</summary>
+    Private Sub Forget(ByVal sender As Object, ByVal e As EventArgs)
+        If Not DirectCast(sender, Form).Visible Then handled.Remove(DirectCast(sender, Form))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

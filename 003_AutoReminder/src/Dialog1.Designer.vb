@@ -41,24 +41,24 @@ Partial Class Dialog1
         Me.Label1.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(12, 37)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(160, 13)
+        Me.Label1.Size = New System.Drawing.Size(174, 13)
         Me.Label1.TabIndex = 1
         Me.Label1.Text = "Remind me again when there are"
         '
         'numberselecter
         '
-        Me.numberselecter.Location = New System.Drawing.Point(175, 35)
+        Me.numberselecter.Location = New System.Drawing.Point(192, 35)
         Me.numberselecter.Maximum = New Decimal(New Integer() {32767, 0, 0, 0})
         Me.numberselecter.Name = "numberselecter"
-        Me.numberselecter.Size = New System.Drawing.Size(50, 20)
+        Me.numberselecter.Size = New System.Drawing.Size(40, 20)
         Me.numberselecter.TabIndex = 2
         '
         'Label2
         '
         Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(228, 37)
+        Me.Label2.Location = New System.Drawing.Point(236, 37)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(62, 13)
+        Me.Label2.Size = New System.Drawing.Size(56, 13)
         Me.Label2.TabIndex = 3
         Me.Label2.Text = "days to go"
         '
