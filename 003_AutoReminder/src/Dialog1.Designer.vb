@@ -41,13 +41,13 @@ Partial Class Dialog1
         Me.Label1.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(12, 37)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(174, 13)
+        Me.Label1.Size = New System.Drawing.Size(183, 13)
         Me.Label1.TabIndex = 1
         Me.Label1.Text = "Remind me again when there are"
         '
         'numberselecter
         '
-        Me.numberselecter.Location = New System.Drawing.Point(192, 35)
+        Me.numberselecter.Location = New System.Drawing.Point(198, 35)
         Me.numberselecter.Maximum = New Decimal(New Integer() {32767, 0, 0, 0})
         Me.numberselecter.Name = "numberselecter"
         Me.numberselecter.Size = New System.Drawing.Size(40, 20)
@@ -56,7 +56,7 @@ Partial Class Dialog1
         'Label2
         '
         Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(236, 37)
+        Me.Label2.Location = New System.Drawing.Point(242, 37)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(56, 13)
         Me.Label2.TabIndex = 3
@@ -83,8 +83,7 @@ Partial Class Dialog1
         'Dialog1
         '
         Me.AcceptButton = Me.OK_Button
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(307, 101)
         Me.Controls.Add(Me.Ignore_Button)
         Me.Controls.Add(Me.OK_Button)
