@@ -9,6 +9,7 @@ export HOME=$(mktemp -d) MONO_IOMAP=all MONO_BROWSER_ENGINE=webkit
 export MONO_PATH=$PWD/stubs/mono-webkit/bin/Debug/net48 ELRIREL_RECORD=$HOME/problems.txt
 port=${ELRIREL_PORT:-8642}
 export http_proxy=http://127.0.0.1:$port
+if (exec 3<>/dev/tcp/127.0.0.1/$port) 2>/dev/null; then echo "port $port is in use: set ELRIREL_PORT" >&2; exit 1; fi
 mono stubs/elrirel-server/bin/Debug/net48/elrirel-server.exe "$port" "$ELRIREL_RECORD" &
 server=$!
 trap 'kill $server' EXIT
