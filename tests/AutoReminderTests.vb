@@ -12,10 +12,6 @@ Public Class AutoReminderTests
         Return Registry.CurrentUser.OpenSubKey(RegTests.KeyPath).GetValue("dates")
     End Function
 
-    Private Function Day(ByVal days As Integer) As String
-        Return Date.Today.AddDays(days).ToString("dd/MM/yyyy")
-    End Function
-
     <Fact>
     Public Sub RunRemindsOfTodayAndWhatIsComingAndKeepsTheChoices()
         Dim wedding As Date = Date.Today.AddDays(4)
@@ -30,12 +26,12 @@ Public Class AutoReminderTests
                                                           dialog.DialogResult = DialogResult.Ignore
                                                       End If
                                                   End Sub,
-                                         Day(0), "Dentist", "3", "3", "F",
+                                         DateReminderTests.Day(0), "Dentist", "3", "3", "F",
                                          wedding.AddYears(-12).ToString("dd/MM/yyyy"), "Wedding", "7", "7", "T",
-                                         Day(2), "Party", "5", "5", "F")
+                                         DateReminderTests.Day(2), "Party", "5", "5", "F")
             Assert.Equal({"Dentist is today"}, dialogs.Messages)
             Assert.Equal({"The 12th event of Wedding is on " & wedding.ToString("dd/MM/yyyy") & " there are 4 days to go",
-                          "Party is on " & Day(2) & " there are 2 days to go"}, shown)
+                          "Party is on " & DateReminderTests.Day(2) & " there are 2 days to go"}, shown)
             Assert.Equal({"-1", "2", "-1"}, {stored(2), stored(7), stored(12)})
         End Using
     End Sub
@@ -44,8 +40,8 @@ Public Class AutoReminderTests
     Public Sub ADismissedThresholdIsRestoredOnceTheDateIsPastOrFarAway()
         Using dialogs As New Dialogs
             Dim stored As String() = Run(dialogs, Sub(dialog) dialog.DialogResult = DialogResult.OK,
-                                         Day(-5), "Past", "-1", "4", "F", Day(-1), "Yesterday", "-1", "4", "F",
-                                         Day(320), "Far", "2", "6", "F", Day(50), "Coming", "3", "3", "F")
+                                         DateReminderTests.Day(-5), "Past", "-1", "4", "F", DateReminderTests.Day(-1), "Yesterday", "-1", "4", "F",
+                                         DateReminderTests.Day(320), "Far", "2", "6", "F", DateReminderTests.Day(50), "Coming", "3", "3", "F")
             Assert.Empty(dialogs.Messages)
             Assert.Equal({"4", "-1", "6", "3"}, {stored(2), stored(7), stored(12), stored(17)})
         End Using
@@ -61,7 +57,7 @@ Public Class AutoReminderTests
 
     <Fact>
     Public Sub TheRealStartEndsNormallyAndWritesNothingWhenNothingIsDue()
-        Dim dates As String() = {Day(50), "Coming", "3", "3", "F"}
+        Dim dates As String() = {DateReminderTests.Day(50), "Coming", "3", "3", "F"}
         Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(RegTests.KeyPath)
             key.SetValue("dates", dates, RegistryValueKind.MultiString)
         End Using

@@ -11,7 +11,7 @@ Public Class DateReminderTests
         Return Registry.CurrentUser.OpenSubKey(RegTests.KeyPath).GetValue("dates")
     End Function
 
-    Private Function Day(ByVal days As Integer) As String
+    Public Shared Function Day(ByVal days As Integer) As String
         Return Date.Today.AddDays(days).ToString("dd/MM/yyyy")
     End Function
 
