@@ -1,9 +1,10 @@
 #!/usr/bin/env bash
 # Starts Date Reminder or Auto Reminder (bash start.sh DateReminder|AutoReminder) after the build,
 # with the ElriRel server stand-in on loopback (started if it is not running) as the HTTP proxy and
-# the web-browser engine stand-in for Mono's WebBrowser.
+# the web-browser engine stand-in for Mono's WebBrowser, and the purchase address's opener (opener.sh).
 set -eu
 cd "$(dirname "$0")"
+. ./opener.sh
 port=${ELRIREL_PORT:-8642}
 if ! (exec 3<>/dev/tcp/127.0.0.1/$port) 2>/dev/null; then
     nohup mono stubs/elrirel-server/bin/Debug/net48/elrirel-server.exe "$port" "${ELRIREL_RECORD:-$HOME/elrirel-problems.txt}" >/dev/null 2>&1 &

@@ -43,23 +43,29 @@ Public Class RegTests
         End Using
     End Sub
 
-    <Fact(Skip:="Mono 6.8 from Debian fails Process.Start(url) with ""Cannot find the specified file"" before it calls xdg-open")>
+    <Fact>
     Public Sub PurchaseHandsThePurchaseAddressToTheSystemsOpener()
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(folder)
         Dim opened As String = IO.Path.Combine(folder, "opened")
-        IO.File.WriteAllText(IO.Path.Combine(folder, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" > '" & opened & "'" & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & opened & "'" & vbLf)
         Process.Start("chmod", "+x " & IO.Path.Combine(folder, "xdg-open")).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", folder & ":" & Environment.GetEnvironmentVariable("PATH"))
         Registry.CurrentUser.DeleteSubKeyTree(KeyPath, False)
+        Dim stayed As Boolean
         Using dialogs As New Dialogs
-            Register(dialogs, Sub(window) window.purchasebut.PerformClick())
+            Register(dialogs, Sub(window)
+                                  window.purchasebut.PerformClick()
+                                  window.purchasebut.PerformClick()
+                                  stayed = window.Visible
+                              End Sub)
         End Using
         For wait As Integer = 1 To 50
-            If IO.File.Exists(opened) AndAlso IO.File.ReadAllText(opened) <> "" Then Exit For
+            If IO.File.Exists(opened) AndAlso IO.File.ReadAllLines(opened).Length = 2 Then Exit For
             Threading.Thread.Sleep(100)
         Next
-        Assert.Equal(Purchase, IO.File.ReadAllText(opened).Trim())
+        Assert.True(stayed)
+        Assert.Equal({Purchase, Purchase}, IO.File.ReadAllLines(opened))
     End Sub
 
     <Fact>

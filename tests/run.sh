@@ -1,9 +1,11 @@
 #!/usr/bin/env bash
 # Builds everything and runs all tests under Xvfb, with their own HOME (so Mono's registry starts
-# empty) and the ElriRel server stand-in on loopback. Its last line is "N passed, N failed".
+# empty), the ElriRel server stand-in on loopback and the purchase address's opener (opener.sh).
+# Its last line is "N passed, N failed".
 set -eu
 cd "$(dirname "$0")/.."
 dotnet build Suite.slnx -nologo -v quiet
+. ./opener.sh
 runner=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
 export HOME=$(mktemp -d) MONO_IOMAP=all MONO_BROWSER_ENGINE=webkit
 export MONO_PATH=$PWD/stubs/mono-webkit/bin/Debug/net48 ELRIREL_RECORD=$HOME/problems.txt
