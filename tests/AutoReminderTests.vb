@@ -48,6 +48,20 @@ Public Class AutoReminderTests
     End Sub
 
     <Fact>
+    Public Sub AYearlyRecordOn29FebruaryIsCountedToThe28thInOtherYears()
+        Dim leap As (Stored As String, Message As String) = DateReminderTests.LeapDay()
+        Dim shown As String = Nothing
+        Using dialogs As New Dialogs
+            Dim stored As String() = Run(dialogs, Sub(dialog)
+                                                      shown = dialog.messagelabel.Text
+                                                      dialog.DialogResult = DialogResult.Ignore
+                                                  End Sub, leap.Stored, "Leap", "400", "400", "T")
+            Assert.Equal(leap.Message, If(shown, dialogs.Messages.Single()))
+            Assert.Equal("-1", stored(2))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReturnEndGivesEnglishOrdinals()
         Using window As New Auto_Reminder.Form1
             Assert.Equal({"1st", "2nd", "3rd", "4th", "11th", "12th", "13th", "22nd", "111th"},

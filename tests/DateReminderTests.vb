@@ -15,6 +15,16 @@ Public Class DateReminderTests
         Return Date.Today.AddDays(days).ToString("dd/MM/yyyy")
     End Function
 
+    ''' <summary>A yearly event on 29 February, stored four to seven years before its next occurrence, which is the 28th in a year
+    ''' without a 29th; and the message that reports it.</summary>
+    Public Shared Function LeapDay() As (Stored As String, Message As String)
+        Dim year As Integer = If(Date.Today.Month > 2, Date.Today.Year + 1, Date.Today.Year)
+        Dim stored As Integer = year - 4 - year Mod 4
+        Dim days As Integer = (New Date(stored, 2, 29).AddYears(year - stored) - Date.Today).Days
+        Return ("29/02/" & stored, "The " & (year - stored) & "th event of Leap " &
+                If(days = 0, "is today", "is on 29/02/" & year & If(days = 1, " there is 1 day", " there are " & days & " days") & " to go"))
+    End Function
+
     Private Function Names(ByVal window As Date_Reminder.Form1) As String()
         Return window.eventview.Items.Cast(Of ListViewItem).Select(Function(item) item.Text).ToArray()
     End Function
@@ -100,7 +110,7 @@ Public Class DateReminderTests
     Public Sub SaveChecksDaysNameAndDateInTheirOrder()
         Using dialogs As New Dialogs, window As Date_Reminder.Form1 = Open("")
             For Each entry As String() In {({"x", "Party", "10/03/2030"}), ({"", "Party", "10/03/2030"}), ({"3", "", "10/03/2030"}),
-                                            ({"3", "Party", "10/0 /2030"}), ({"3", "Party", "10/00/2030"}), ({"3", "Party", "10/13/2030"}),
+                                            ({"3", "Party", "10/0 /2030"}), ({"3", "Party", "10/03/20"}), ({"3", "Party", "10/00/2030"}), ({"3", "Party", "10/13/2030"}),
                                             ({"3", "Party", "00/03/2030"}), ({"3", "Party", "29/02/1900"}), ({"3", "Leap2000", "29/02/2000"}),
                                             ({"3", "Leap2024", "29/02/2024"})}
                 window.togo.Text = entry(0)
@@ -111,6 +121,7 @@ Public Class DateReminderTests
             Dim days As String = "Error, please enter a valid number of days before you wish to be informed of the event"
             Dim month As String = "Error, please enter a valid date, the month must be between 01 and 12"
             Assert.Equal({days, days, "Error, please enter an event",
+                          "Error, please enter a valid date, you can't have spaces please enter zero instead",
                           "Error, please enter a valid date, you can't have spaces please enter zero instead", month, month,
                           "Error, please enter a valid date, the day can't be less than 01", "Error, please enter a valid date",
                           "Leap2000 has been successfully added", "Leap2024 has been successfully added"}, dialogs.Messages)
@@ -156,6 +167,26 @@ Public Class DateReminderTests
             window.search.PerformClick()
             Assert.Equal({found, found, found, found, "Please enter some details to search for",
                           "No events could be found that match your search"}, dialogs.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EachSearchKindCountsAYearlyEventOn29FebruaryToThe28thInOtherYears()
+        Dim leap As String = LeapDay().Stored
+        Using dialogs As New Dialogs, window As Date_Reminder.Form1 = Open(leap, "Leap", "1", "1", "T")
+            window.sdays.Text = "400"
+            window.search.PerformClick()
+            window.sdays.Text = ""
+            window.sevent.Text = "Leap"
+            window.search.PerformClick()
+            window.sevent.Text = ""
+            window.sdate.Text = "29/02"
+            window.search.PerformClick()
+            window.syear.Text = Right(leap, 4)
+            window.search.PerformClick()
+            window.sdate.Text = ""
+            window.search.PerformClick()
+            Assert.Equal(Enumerable.Repeat(LeapDay().Message, 5), dialogs.Messages)
         End Using
     End Sub
 

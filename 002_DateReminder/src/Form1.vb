@@ -347,7 +347,9 @@ Public Class Form1
                             ' falls this year, and today itself counts as this year. Both sides
                             ' are zero-padded two-digit strings, so string order matches numeric
                             ' order. For example, today 15/08/2024 and an event on 10/03/1990 give
-                            ' 2025.
+                            ' 2025. An event whose stored year is still to come first falls in that
+                            ' year. The stored date is moved on by whole years, so 29 February falls
+                            ' on the 28th in a year without a 29th.
                             If realfmonth > cmonth Then
                                 fyear = Val(realfyear) + 1
 
@@ -356,7 +358,8 @@ Public Class Form1
                             Else
                                 fyear = realfyear
                             End If
-                            Dim [cdate] As Date = CDate(cday & " " & MonthName(cmonth) & ", " & fyear)
+                            If Val(cyear) > Val(fyear) Then fyear = cyear
+                            Dim [cdate] As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
                             Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
                             total = DateDiff(DateInterval.Day, fdate, [cdate])
                         End If
@@ -483,8 +486,9 @@ Public Class Form1
                                 Else
                                     fyear = realfyear
                                 End If
+                                If Val(cyear) > Val(fyear) Then fyear = cyear
 
-                                Dim [cdate] As Date = CDate(cday & " " & MonthName(cmonth) & ", " & fyear)
+                                Dim [cdate] As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
                                 Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
                                 total = DateDiff(DateInterval.Day, fdate, [cdate])
 
@@ -614,8 +618,9 @@ Public Class Form1
                                     Else
                                         fyear = realfyear
                                     End If
+                                    If Val(cyear) > Val(fyear) Then fyear = cyear
 
-                                    Dim [cdate] As Date = CDate(cday & " " & MonthName(cmonth) & ", " & fyear)
+                                    Dim [cdate] As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
                                     Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
                                     total = DateDiff(DateInterval.Day, fdate, [cdate])
 
@@ -745,8 +750,9 @@ Public Class Form1
                                     Else
                                         fyear = realfyear
                                     End If
+                                    If Val(cyear) > Val(fyear) Then fyear = cyear
 
-                                    Dim [cdate] As Date = CDate(cday & " " & MonthName(cmonth) & ", " & fyear)
+                                    Dim [cdate] As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
                                     Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
                                     total = DateDiff(DateInterval.Day, fdate, [cdate])
 
@@ -879,8 +885,9 @@ Public Class Form1
                                     Else
                                         fyear = realfyear
                                     End If
+                                    If Val(cyear) > Val(fyear) Then fyear = cyear
 
-                                    Dim [cdate] As Date = CDate(cday & " " & MonthName(cmonth) & ", " & fyear)
+                                    Dim [cdate] As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
                                     Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
                                     total = DateDiff(DateInterval.Day, fdate, [cdate])
 
@@ -1062,10 +1069,11 @@ Public Class Form1
 
             Dim charnum As Integer = 1
 
-            ' The mask "##/##/####" shows unfilled positions as spaces. All ten characters must be
-            ' filled before the parts can be sliced by position.
+            ' The mask "##/##/####" shows unfilled positions as spaces and leaves trailing ones out,
+            ' so the text is padded to ten. All ten characters must be filled before the parts can be
+            ' sliced by position.
             Do While charnum < 11
-                Dim month As String = GetChar(datebox.Text, charnum)
+                Dim month As String = GetChar(datebox.Text.PadRight(10), charnum)
                 If month = " " Then
                     MsgBox("Error, please enter a valid date, you can't have spaces please enter zero instead", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub

@@ -148,7 +148,8 @@ Public Class Form1
 
                         ' These zero-padded two-digit strings compare in numeric order. If the
                         ' month or day has passed this year, the next year's date is used. The
-                        ' same day stays in this year and gives 0.
+                        ' same day stays in this year and gives 0. A stored year still to come is
+                        ' the first occurrence.
                         If todaymonth > dateexpmonth Then
                             detail = Val(todayyear) + 1
                         ElseIf todaymonth = dateexpmonth And todayday > dateexpday Then
@@ -156,10 +157,12 @@ Public Class Form1
                         Else
                             detail = todayyear
                         End If
+                        If Val(dateexpyear) > Val(detail) Then detail = dateexpyear
 
-                        'exp date change
-                        datestrnew = dateexpday & " " & MonthName(dateexpmonth) & ", " & detail
-                        todayformat = datestrnew
+                        'exp date change, by whole years, so 29 February falls on the 28th in a
+                        'year without a 29th
+                        datestrnew = dateexpday & " " & MonthName(dateexpmonth) & ", " & dateexpyear
+                        todayformat = DateAdd(DateInterval.Year, Val(detail) - Val(dateexpyear), CDate(datestrnew))
 
                         'get todays date
                         datestrnew = todayday & " " & MonthName(todaymonth) & ", " & todayyear
