@@ -172,8 +172,8 @@ Public Class DateReminderTests
 
     <Fact>
     Public Sub EachSearchKindCountsAYearlyEventOn29FebruaryToThe28thInOtherYears()
-        Dim leap As String = LeapDay().Stored
-        Using dialogs As New Dialogs, window As Date_Reminder.Form1 = Open(leap, "Leap", "1", "1", "T")
+        Dim leap As (Stored As String, Message As String) = LeapDay()
+        Using dialogs As New Dialogs, window As Date_Reminder.Form1 = Open(leap.Stored, "Leap", "1", "1", "T")
             window.sdays.Text = "400"
             window.search.PerformClick()
             window.sdays.Text = ""
@@ -182,11 +182,11 @@ Public Class DateReminderTests
             window.sevent.Text = ""
             window.sdate.Text = "29/02"
             window.search.PerformClick()
-            window.syear.Text = Right(leap, 4)
+            window.syear.Text = Right(leap.Stored, 4)
             window.search.PerformClick()
             window.sdate.Text = ""
             window.search.PerformClick()
-            Assert.Equal(Enumerable.Repeat(LeapDay().Message, 5), dialogs.Messages)
+            Assert.Equal(Enumerable.Repeat(leap.Message, 5), dialogs.Messages)
         End Using
     End Sub
 
