@@ -160,13 +160,13 @@ Public Class Form1
         ' record, so col - 4 is the date and col - 3 the name. Two events give Length 10 and col
         ' takes 4 and 9. The seeded value has Length 1 and yields no events. A trailing run
         ' shorter than five strings is never reached.
-        Dim datagrid As String() = configloc.GetValue("dates")
+        Dim passdata As String() = configloc.GetValue("dates")
 
-        If datagrid.Length > 4 Then
+        If passdata.Length > 4 Then
             Dim col As Integer = 4
-            Do While col < datagrid.Length
-                Dim eventname As String = datagrid(col - 3)
-                Dim eventdate As String = datagrid(col - 4)
+            Do While col < passdata.Length
+                Dim eventname As String = passdata(col - 3)
+                Dim eventdate As String = passdata(col - 4)
 
                 ' Records with an empty name are left out of both lists.
                 If eventname <> "" Then
@@ -275,9 +275,9 @@ Public Class Form1
             ' Val reads leading digits only. Non-numeric text gives 0, which reports only today's
             ' events.
             Dim days As Integer = Val(sdays.Text)
-            Dim finaldate As String
+            Dim today As String
             ' Today's date is sliced by position: day at 1, month at 4, year at 7.
-            finaldate = System.DateTime.Now.ToString("dd/MM/yyyy")
+            today = System.DateTime.Now.ToString("dd/MM/yyyy")
             Dim passdata As String() = configloc.GetValue("dates")
             Dim d As Integer = 4
 
@@ -295,17 +295,17 @@ Public Class Form1
                             Dim cmonth As String = Mid(eventdate, 4, 2)
                             Dim cday As String = Mid(eventdate, 1, 2)
                             Dim cyear As String = Mid(eventdate, 7, 4)
-                            Dim fyear As String = Mid(finaldate, 7, 4)
-                            Dim fmonth As String = Mid(finaldate, 4, 2)
-                            Dim fday As String = Mid(finaldate, 1, 2)
+                            Dim fyear As String = Mid(today, 7, 4)
+                            Dim fmonth As String = Mid(today, 4, 2)
+                            Dim fday As String = Mid(today, 1, 2)
 
                             ' The date is rebuilt as "day MonthName, year", for example "10 March,
                             ' 2025", so CDate does not depend on the culture's order of day and
                             ' month in a short date. The difference is taken from today's date
                             ' only, so the time of day never affects the count.
-                            Dim [cdate] As Date = CDate(cday & " " & MonthName(cmonth) & ", " & cyear)
+                            Dim eventdue As Date = CDate(cday & " " & MonthName(cmonth) & ", " & cyear)
                             Dim fdate As Date = CDate(fday & " " & MonthName(fmonth) & ", " & fyear)
-                            total = DateDiff(DateInterval.Day, fdate, [cdate])
+                            total = DateDiff(DateInterval.Day, fdate, eventdue)
                         End If
                         ' The window is inclusive at both ends. With days = 7, events today (0)
                         ' through seven days from now (7) are reported. Past one-off events give a
@@ -313,13 +313,13 @@ Public Class Form1
                         If Val(total) <= Val(days) Then
                             If Val(total) >= 0 Then
                                 Dim edate As String = eventdate
-                                Dim enamei As String = passdata(d - 3)
+                                Dim ename As String = passdata(d - 3)
                                 If total = 0 Then
-                                    MsgBox(enamei & " is today")
+                                    MsgBox(ename & " is today")
                                 ElseIf total = 1 Then
-                                    MsgBox(enamei & " is on " & edate & " there is " & total & " day to go")
+                                    MsgBox(ename & " is on " & edate & " there is " & total & " day to go")
                                 Else
-                                    MsgBox(enamei & " is on " & edate & " there are " & total & " days to go")
+                                    MsgBox(ename & " is on " & edate & " there are " & total & " days to go")
                                 End If
                                 go = True
                             End If
@@ -334,9 +334,9 @@ Public Class Form1
                         Dim eventdate As String = passdata(d - 4)
 
                         If eventdate <> "" Then
-                            Dim realfdate As String = Mid(finaldate, 1, 2)
-                            Dim realfmonth As String = Mid(finaldate, 4, 2)
-                            Dim realfyear As String = Mid(finaldate, 7, 4)
+                            Dim realfdate As String = Mid(today, 1, 2)
+                            Dim realfmonth As String = Mid(today, 4, 2)
+                            Dim realfyear As String = Mid(today, 7, 4)
                             cyear = Mid(eventdate, 7, 4)
                             cmonth = Mid(eventdate, 4, 2)
                             cday = Mid(eventdate, 1, 2)
@@ -359,16 +359,16 @@ Public Class Form1
                                 fyear = realfyear
                             End If
                             If Val(cyear) > Val(fyear) Then fyear = cyear
-                            Dim [cdate] As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
+                            Dim eventdue As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
                             Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
-                            total = DateDiff(DateInterval.Day, fdate, [cdate])
+                            total = DateDiff(DateInterval.Day, fdate, eventdue)
                         End If
                         If Val(total) <= Val(days) Then
                             If Val(total) >= 0 Then
                                 ' The shown date uses the year of the next occurrence, not the
                                 ' stored year.
                                 Dim edate As String = cday & "/" & cmonth & "/" & fyear
-                                Dim enamei As String = passdata(d - 3)
+                                Dim ename As String = passdata(d - 3)
                                 ' This is the number of years from the stored year to the next
                                 ' occurrence. 10/03/1990 with its next occurrence in 2025 gives
                                 ' 35, which is shown as "The 35th event of ...".
@@ -385,22 +385,22 @@ Public Class Form1
 
                                 If nameend = "" Then
                                     If total = 0 Then
-                                        MsgBox(enamei & " is today")
+                                        MsgBox(ename & " is today")
                                     ElseIf total = 1 Then
-                                        MsgBox(enamei & " is on " & edate & " there is " & total & " day to go")
+                                        MsgBox(ename & " is on " & edate & " there is " & total & " day to go")
                                     Else
-                                        MsgBox(enamei & " is on " & edate & " there are " & total & " days to go")
+                                        MsgBox(ename & " is on " & edate & " there are " & total & " days to go")
                                     End If
 
                                 Else
 
                                     If total = 0 Then
-                                        MsgBox("The " & nameend & " event of " & enamei & " is today")
+                                        MsgBox("The " & nameend & " event of " & ename & " is today")
                                     ElseIf total = 1 Then
-                                        MsgBox("The " & nameend & " event of " & enamei & " is on " & edate & " there is " & total & " day to go")
+                                        MsgBox("The " & nameend & " event of " & ename & " is on " & edate & " there is " & total & " day to go")
 
                                     Else
-                                        MsgBox("The " & nameend & " event of " & enamei & " is on " & edate & " there are " & total & " days to go")
+                                        MsgBox("The " & nameend & " event of " & ename & " is on " & edate & " there are " & total & " days to go")
 
                                     End If
                                 End If
@@ -415,8 +415,8 @@ Public Class Form1
 
         ElseIf sevent.Text <> "" Then
 
-            Dim finaldate As String
-            finaldate = System.DateTime.Now.ToString("dd/MM/yyyy")
+            Dim today As String
+            today = System.DateTime.Now.ToString("dd/MM/yyyy")
             Dim passdata As String() = configloc.GetValue("dates")
             Dim d As Integer = 4
 
@@ -435,26 +435,26 @@ Public Class Form1
                                 Dim cday As String = Mid(eventdate, 1, 2)
                                 Dim cyear As String = Mid(eventdate, 7, 4)
 
-                                Dim fyear As String = Mid(finaldate, 7, 4)
-                                Dim fmonth As String = Mid(finaldate, 4, 2)
-                                Dim fday As String = Mid(finaldate, 1, 2)
+                                Dim fyear As String = Mid(today, 7, 4)
+                                Dim fmonth As String = Mid(today, 4, 2)
+                                Dim fday As String = Mid(today, 1, 2)
 
-                                Dim [cdate] As Date = CDate(cday & " " & MonthName(cmonth) & ", " & cyear)
+                                Dim eventdue As Date = CDate(cday & " " & MonthName(cmonth) & ", " & cyear)
                                 Dim fdate As Date = CDate(fday & " " & MonthName(fmonth) & ", " & fyear)
-                                total = DateDiff(DateInterval.Day, fdate, [cdate])
+                                total = DateDiff(DateInterval.Day, fdate, eventdue)
                             End If
                             ' Unlike the days search, a past one-off event is still reported, with
                             ' its stored date and no countdown.
                             If Val(total) >= 0 Then
                                 Dim edate As String = eventdate
-                                Dim enamei As String = passdata(d - 3)
+                                Dim ename As String = passdata(d - 3)
 
                                 If total = 0 Then
-                                    MsgBox(enamei & " is today")
+                                    MsgBox(ename & " is today")
                                 ElseIf total = 1 Then
-                                    MsgBox(enamei & " is on " & edate & " there is " & total & " day to go")
+                                    MsgBox(ename & " is on " & edate & " there is " & total & " day to go")
                                 Else
-                                    MsgBox(enamei & " is on " & edate & " there are " & total & " days to go")
+                                    MsgBox(ename & " is on " & edate & " there are " & total & " days to go")
                                 End If
                                 go = True
                             Else
@@ -471,9 +471,9 @@ Public Class Form1
                             Dim eventdate As String = passdata(d - 4)
 
                             If eventdate <> "" Then
-                                Dim realfdate As String = Mid(finaldate, 1, 2)
-                                Dim realfmonth As String = Mid(finaldate, 4, 2)
-                                Dim realfyear As String = Mid(finaldate, 7, 4)
+                                Dim realfdate As String = Mid(today, 1, 2)
+                                Dim realfmonth As String = Mid(today, 4, 2)
+                                Dim realfyear As String = Mid(today, 7, 4)
                                 cyear = Mid(eventdate, 7, 4)
                                 cmonth = Mid(eventdate, 4, 2)
                                 cday = Mid(eventdate, 1, 2)
@@ -488,14 +488,14 @@ Public Class Form1
                                 End If
                                 If Val(cyear) > Val(fyear) Then fyear = cyear
 
-                                Dim [cdate] As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
+                                Dim eventdue As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
                                 Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
-                                total = DateDiff(DateInterval.Day, fdate, [cdate])
+                                total = DateDiff(DateInterval.Day, fdate, eventdue)
 
                             End If
                             If Val(total) >= 0 Then
                                 Dim edate As String = cday & "/" & cmonth & "/" & fyear
-                                Dim enamei As String = passdata(d - 3)
+                                Dim ename As String = passdata(d - 3)
                                 Dim ndate As Integer = Val(fyear) - Val(cyear)
                                 Dim nameend As String
 
@@ -508,23 +508,23 @@ Public Class Form1
 
                                 If nameend = "" Then
                                     If total = 0 Then
-                                        MsgBox(enamei & " is today")
+                                        MsgBox(ename & " is today")
                                     ElseIf total = 1 Then
-                                        MsgBox(enamei & " is on " & edate & " there is " & total & " day to go")
+                                        MsgBox(ename & " is on " & edate & " there is " & total & " day to go")
 
                                     Else
-                                        MsgBox(enamei & " is on " & edate & " there are " & total & " days to go")
+                                        MsgBox(ename & " is on " & edate & " there are " & total & " days to go")
 
                                     End If
 
                                 Else
                                     If total = 0 Then
-                                        MsgBox("The " & nameend & " event of " & enamei & " is today")
+                                        MsgBox("The " & nameend & " event of " & ename & " is today")
                                     ElseIf total = 1 Then
-                                        MsgBox("The " & nameend & " event of " & enamei & " is on " & edate & " there is " & total & " day to go")
+                                        MsgBox("The " & nameend & " event of " & ename & " is on " & edate & " there is " & total & " day to go")
 
                                     Else
-                                        MsgBox("The " & nameend & " event of " & enamei & " is on " & edate & " there are " & total & " days to go")
+                                        MsgBox("The " & nameend & " event of " & ename & " is on " & edate & " there are " & total & " days to go")
 
                                     End If
                                 End If
@@ -544,8 +544,8 @@ Public Class Form1
             ' An empty year means day and month are matched in any year.
             If syear.Text = "" Then
                 'Different criteria for different searches, first search if it's a yearly event then weight against that.
-                Dim finaldate As String
-                finaldate = System.DateTime.Now.ToString("dd/MM/yyyy")
+                Dim today As String
+                today = System.DateTime.Now.ToString("dd/MM/yyyy")
                 Dim passdata As String() = configloc.GetValue("dates")
                 Dim d As Integer = 4
 
@@ -564,24 +564,24 @@ Public Class Form1
                                     Dim cday As String = Mid(eventdate, 1, 2)
                                     Dim cyear As String = Mid(eventdate, 7, 4)
 
-                                    Dim fyear As String = Mid(finaldate, 7, 4)
-                                    Dim fmonth As String = Mid(finaldate, 4, 2)
-                                    Dim fday As String = Mid(finaldate, 1, 2)
+                                    Dim fyear As String = Mid(today, 7, 4)
+                                    Dim fmonth As String = Mid(today, 4, 2)
+                                    Dim fday As String = Mid(today, 1, 2)
 
-                                    Dim [cdate] As Date = CDate(cday & " " & MonthName(cmonth) & ", " & cyear)
+                                    Dim eventdue As Date = CDate(cday & " " & MonthName(cmonth) & ", " & cyear)
                                     Dim fdate As Date = CDate(fday & " " & MonthName(fmonth) & ", " & fyear)
-                                    total = DateDiff(DateInterval.Day, fdate, [cdate])
+                                    total = DateDiff(DateInterval.Day, fdate, eventdue)
                                 End If
                                 If Val(total) >= 0 Then
                                     Dim edate As String = eventdate
-                                    Dim enamei As String = passdata(d - 3)
+                                    Dim ename As String = passdata(d - 3)
 
                                     If total = 0 Then
-                                        MsgBox(enamei & " is today")
+                                        MsgBox(ename & " is today")
                                     ElseIf total = 1 Then
-                                        MsgBox(enamei & " is on " & edate & " there is " & total & " day to go")
+                                        MsgBox(ename & " is on " & edate & " there is " & total & " day to go")
                                     Else
-                                        MsgBox(enamei & " is on " & edate & " there are " & total & " days to go")
+                                        MsgBox(ename & " is on " & edate & " there are " & total & " days to go")
                                     End If
                                     go = True
                                 Else
@@ -599,9 +599,9 @@ Public Class Form1
                                 Dim eventdate As String = passdata(d - 4)
 
                                 If eventdate <> "" Then
-                                    Dim realfdate As String = Mid(finaldate, 1, 2)
-                                    Dim realfmonth As String = Mid(finaldate, 4, 2)
-                                    Dim realfyear As String = Mid(finaldate, 7, 4)
+                                    Dim realfdate As String = Mid(today, 1, 2)
+                                    Dim realfmonth As String = Mid(today, 4, 2)
+                                    Dim realfyear As String = Mid(today, 7, 4)
                                     cyear = Mid(eventdate, 7, 4)
                                     cmonth = Mid(eventdate, 4, 2)
                                     cday = Mid(eventdate, 1, 2)
@@ -620,14 +620,14 @@ Public Class Form1
                                     End If
                                     If Val(cyear) > Val(fyear) Then fyear = cyear
 
-                                    Dim [cdate] As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
+                                    Dim eventdue As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
                                     Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
-                                    total = DateDiff(DateInterval.Day, fdate, [cdate])
+                                    total = DateDiff(DateInterval.Day, fdate, eventdue)
 
                                 End If
                                 If Val(total) >= 0 Then
                                     Dim edate As String = cday & "/" & cmonth & "/" & fyear
-                                    Dim enamei As String = passdata(d - 3)
+                                    Dim ename As String = passdata(d - 3)
                                     Dim ndate As Integer = Val(fyear) - Val(cyear)
                                     Dim nameend As String
 
@@ -640,23 +640,23 @@ Public Class Form1
 
                                     If nameend = "" Then
                                         If total = 0 Then
-                                            MsgBox(enamei & " is today")
+                                            MsgBox(ename & " is today")
                                         ElseIf total = 1 Then
-                                            MsgBox(enamei & " is on " & edate & " there is " & total & " day to go")
+                                            MsgBox(ename & " is on " & edate & " there is " & total & " day to go")
 
                                         Else
-                                            MsgBox(enamei & " is on " & edate & " there are " & total & " days to go")
+                                            MsgBox(ename & " is on " & edate & " there are " & total & " days to go")
 
                                         End If
 
                                     Else
                                         If total = 0 Then
-                                            MsgBox("The " & nameend & " event of " & enamei & " is today")
+                                            MsgBox("The " & nameend & " event of " & ename & " is today")
                                         ElseIf total = 1 Then
-                                            MsgBox("The " & nameend & " event of " & enamei & " is on " & edate & " there is " & total & " day to go")
+                                            MsgBox("The " & nameend & " event of " & ename & " is on " & edate & " there is " & total & " day to go")
 
                                         Else
-                                            MsgBox("The " & nameend & " event of " & enamei & " is on " & edate & " there are " & total & " days to go")
+                                            MsgBox("The " & nameend & " event of " & ename & " is on " & edate & " there are " & total & " days to go")
 
                                         End If
                                     End If
@@ -675,8 +675,8 @@ Public Class Form1
 
             Else 'OK, now search by year and the day date.
 
-                Dim finaldate As String
-                finaldate = System.DateTime.Now.ToString("dd/MM/yyyy")
+                Dim today As String
+                today = System.DateTime.Now.ToString("dd/MM/yyyy")
                 Dim passdata As String() = configloc.GetValue("dates")
                 Dim d As Integer = 4
 
@@ -696,24 +696,24 @@ Public Class Form1
                                     Dim cday As String = Mid(eventdate, 1, 2)
                                     Dim cyear As String = Mid(eventdate, 7, 4)
 
-                                    Dim fyear As String = Mid(finaldate, 7, 4)
-                                    Dim fmonth As String = Mid(finaldate, 4, 2)
-                                    Dim fday As String = Mid(finaldate, 1, 2)
+                                    Dim fyear As String = Mid(today, 7, 4)
+                                    Dim fmonth As String = Mid(today, 4, 2)
+                                    Dim fday As String = Mid(today, 1, 2)
 
-                                    Dim [cdate] As Date = CDate(cday & " " & MonthName(cmonth) & ", " & cyear)
+                                    Dim eventdue As Date = CDate(cday & " " & MonthName(cmonth) & ", " & cyear)
                                     Dim fdate As Date = CDate(fday & " " & MonthName(fmonth) & ", " & fyear)
-                                    total = DateDiff(DateInterval.Day, fdate, [cdate])
+                                    total = DateDiff(DateInterval.Day, fdate, eventdue)
                                 End If
                                 If Val(total) >= 0 Then
                                     Dim edate As String = eventdate
-                                    Dim enamei As String = passdata(d - 3)
+                                    Dim ename As String = passdata(d - 3)
 
                                     If total = 0 Then
-                                        MsgBox(enamei & " is today")
+                                        MsgBox(ename & " is today")
                                     ElseIf total = 1 Then
-                                        MsgBox(enamei & " is on " & edate & " there is " & total & " day to go")
+                                        MsgBox(ename & " is on " & edate & " there is " & total & " day to go")
                                     Else
-                                        MsgBox(enamei & " is on " & edate & " there are " & total & " days to go")
+                                        MsgBox(ename & " is on " & edate & " there are " & total & " days to go")
                                     End If
                                     go = True
 
@@ -731,9 +731,9 @@ Public Class Form1
                                 Dim eventdate As String = passdata(d - 4)
 
                                 If eventdate <> "" Then
-                                    Dim realfdate As String = Mid(finaldate, 1, 2)
-                                    Dim realfmonth As String = Mid(finaldate, 4, 2)
-                                    Dim realfyear As String = Mid(finaldate, 7, 4)
+                                    Dim realfdate As String = Mid(today, 1, 2)
+                                    Dim realfmonth As String = Mid(today, 4, 2)
+                                    Dim realfyear As String = Mid(today, 7, 4)
                                     cyear = Mid(eventdate, 7, 4)
                                     cmonth = Mid(eventdate, 4, 2)
                                     cday = Mid(eventdate, 1, 2)
@@ -752,14 +752,14 @@ Public Class Form1
                                     End If
                                     If Val(cyear) > Val(fyear) Then fyear = cyear
 
-                                    Dim [cdate] As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
+                                    Dim eventdue As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
                                     Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
-                                    total = DateDiff(DateInterval.Day, fdate, [cdate])
+                                    total = DateDiff(DateInterval.Day, fdate, eventdue)
 
                                 End If
                                 If Val(total) >= 0 Then
                                     Dim edate As String = cday & "/" & cmonth & "/" & fyear
-                                    Dim enamei As String = passdata(d - 3)
+                                    Dim ename As String = passdata(d - 3)
                                     Dim ndate As Integer = Val(fyear) - Val(cyear)
                                     Dim nameend As String
 
@@ -772,23 +772,23 @@ Public Class Form1
 
                                     If nameend = "" Then
                                         If total = 0 Then
-                                            MsgBox(enamei & " is today")
+                                            MsgBox(ename & " is today")
                                         ElseIf total = 1 Then
-                                            MsgBox(enamei & " is on " & edate & " there is " & total & " day to go")
+                                            MsgBox(ename & " is on " & edate & " there is " & total & " day to go")
 
                                         Else
-                                            MsgBox(enamei & " is on " & edate & " there are " & total & " days to go")
+                                            MsgBox(ename & " is on " & edate & " there are " & total & " days to go")
 
                                         End If
 
                                     Else
                                         If total = 0 Then
-                                            MsgBox("The " & nameend & " event of " & enamei & " is today")
+                                            MsgBox("The " & nameend & " event of " & ename & " is today")
                                         ElseIf total = 1 Then
-                                            MsgBox("The " & nameend & " event of " & enamei & " is on " & edate & " there is " & total & " day to go")
+                                            MsgBox("The " & nameend & " event of " & ename & " is on " & edate & " there is " & total & " day to go")
 
                                         Else
-                                            MsgBox("The " & nameend & " event of " & enamei & " is on " & edate & " there are " & total & " days to go")
+                                            MsgBox("The " & nameend & " event of " & ename & " is on " & edate & " there are " & total & " days to go")
 
                                         End If
                                     End If
@@ -809,8 +809,8 @@ Public Class Form1
         Else
             'Add year only search here, code really needs to be restructured, it grew as I added more searches. Isn't very elegant!
             If syear.Text <> "" Then
-                Dim finaldate As String
-                finaldate = System.DateTime.Now.ToString("dd/MM/yyyy")
+                Dim today As String
+                today = System.DateTime.Now.ToString("dd/MM/yyyy")
                 Dim passdata As String() = configloc.GetValue("dates")
                 Dim d As Integer = 4
 
@@ -831,24 +831,24 @@ Public Class Form1
                                     Dim cday As String = Mid(eventdate, 1, 2)
                                     Dim cyear As String = Mid(eventdate, 7, 4)
 
-                                    Dim fyear As String = Mid(finaldate, 7, 4)
-                                    Dim fmonth As String = Mid(finaldate, 4, 2)
-                                    Dim fday As String = Mid(finaldate, 1, 2)
+                                    Dim fyear As String = Mid(today, 7, 4)
+                                    Dim fmonth As String = Mid(today, 4, 2)
+                                    Dim fday As String = Mid(today, 1, 2)
 
-                                    Dim [cdate] As Date = CDate(cday & " " & MonthName(cmonth) & ", " & cyear)
+                                    Dim eventdue As Date = CDate(cday & " " & MonthName(cmonth) & ", " & cyear)
                                     Dim fdate As Date = CDate(fday & " " & MonthName(fmonth) & ", " & fyear)
-                                    total = DateDiff(DateInterval.Day, fdate, [cdate])
+                                    total = DateDiff(DateInterval.Day, fdate, eventdue)
                                 End If
                                 If Val(total) >= 0 Then
                                     Dim edate As String = eventdate
-                                    Dim enamei As String = passdata(d - 3)
+                                    Dim ename As String = passdata(d - 3)
 
                                     If total = 0 Then
-                                        MsgBox(enamei & " is today")
+                                        MsgBox(ename & " is today")
                                     ElseIf total = 1 Then
-                                        MsgBox(enamei & " is on " & edate & " there is " & total & " day to go")
+                                        MsgBox(ename & " is on " & edate & " there is " & total & " day to go")
                                     Else
-                                        MsgBox(enamei & " is on " & edate & " there are " & total & " days to go")
+                                        MsgBox(ename & " is on " & edate & " there are " & total & " days to go")
                                     End If
                                     go = True
 
@@ -866,9 +866,9 @@ Public Class Form1
                                 Dim eventdate As String = passdata(d - 4)
 
                                 If eventdate <> "" Then
-                                    Dim realfdate As String = Mid(finaldate, 1, 2)
-                                    Dim realfmonth As String = Mid(finaldate, 4, 2)
-                                    Dim realfyear As String = Mid(finaldate, 7, 4)
+                                    Dim realfdate As String = Mid(today, 1, 2)
+                                    Dim realfmonth As String = Mid(today, 4, 2)
+                                    Dim realfyear As String = Mid(today, 7, 4)
                                     cyear = Mid(eventdate, 7, 4)
                                     cmonth = Mid(eventdate, 4, 2)
                                     cday = Mid(eventdate, 1, 2)
@@ -887,14 +887,14 @@ Public Class Form1
                                     End If
                                     If Val(cyear) > Val(fyear) Then fyear = cyear
 
-                                    Dim [cdate] As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
+                                    Dim eventdue As Date = DateAdd(DateInterval.Year, Val(fyear) - Val(cyear), CDate(cday & " " & MonthName(cmonth) & ", " & cyear))
                                     Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
-                                    total = DateDiff(DateInterval.Day, fdate, [cdate])
+                                    total = DateDiff(DateInterval.Day, fdate, eventdue)
 
                                 End If
                                 If Val(total) >= 0 Then
                                     Dim edate As String = cday & "/" & cmonth & "/" & fyear
-                                    Dim enamei As String = passdata(d - 3)
+                                    Dim ename As String = passdata(d - 3)
                                     Dim ndate As Integer = Val(fyear) - Val(cyear)
                                     Dim nameend As String
 
@@ -907,23 +907,23 @@ Public Class Form1
 
                                     If nameend = "" Then
                                         If total = 0 Then
-                                            MsgBox(enamei & " is today")
+                                            MsgBox(ename & " is today")
                                         ElseIf total = 1 Then
-                                            MsgBox(enamei & " is on " & edate & " there is " & total & " day to go")
+                                            MsgBox(ename & " is on " & edate & " there is " & total & " day to go")
 
                                         Else
-                                            MsgBox(enamei & " is on " & edate & " there are " & total & " days to go")
+                                            MsgBox(ename & " is on " & edate & " there are " & total & " days to go")
 
                                         End If
 
                                     Else
                                         If total = 0 Then
-                                            MsgBox("The " & nameend & " event of " & enamei & " is today")
+                                            MsgBox("The " & nameend & " event of " & ename & " is today")
                                         ElseIf total = 1 Then
-                                            MsgBox("The " & nameend & " event of " & enamei & " is on " & edate & " there is " & total & " day to go")
+                                            MsgBox("The " & nameend & " event of " & ename & " is on " & edate & " there is " & total & " day to go")
 
                                         Else
-                                            MsgBox("The " & nameend & " event of " & enamei & " is on " & edate & " there are " & total & " days to go")
+                                            MsgBox("The " & nameend & " event of " & ename & " is on " & edate & " there are " & total & " days to go")
 
                                         End If
                                     End If
@@ -1073,8 +1073,8 @@ Public Class Form1
             ' so the text is padded to ten. All ten characters must be filled before the parts can be
             ' sliced by position.
             Do While charnum < 11
-                Dim month As String = GetChar(datebox.Text.PadRight(10), charnum)
-                If month = " " Then
+                Dim datechar As String = GetChar(datebox.Text.PadRight(10), charnum)
+                If datechar = " " Then
                     MsgBox("Error, please enter a valid date, you can't have spaces please enter zero instead", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub
                 End If
