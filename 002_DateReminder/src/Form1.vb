@@ -310,8 +310,8 @@ Public Class Form1
                         ' The window is inclusive at both ends. With days = 7, events today (0)
                         ' through seven days from now (7) are reported. Past one-off events give a
                         ' negative total and are left out.
-                        If Val(total) <= Val(days) Then
-                            If Val(total) >= 0 Then
+                        If total <= days Then
+                            If total >= 0 Then
                                 Dim edate As String = eventdate
                                 Dim ename As String = passdata(d - 3)
                                 If total = 0 Then
@@ -363,8 +363,8 @@ Public Class Form1
                             Dim fdate As Date = CDate(realfdate & " " & MonthName(realfmonth) & ", " & realfyear)
                             total = DateDiff(DateInterval.Day, fdate, eventdue)
                         End If
-                        If Val(total) <= Val(days) Then
-                            If Val(total) >= 0 Then
+                        If total <= days Then
+                            If total >= 0 Then
                                 ' The shown date uses the year of the next occurrence, not the
                                 ' stored year.
                                 Dim edate As String = cday & "/" & cmonth & "/" & fyear
@@ -445,7 +445,7 @@ Public Class Form1
                             End If
                             ' Unlike the days search, a past one-off event is still reported, with
                             ' its stored date and no countdown.
-                            If Val(total) >= 0 Then
+                            If total >= 0 Then
                                 Dim edate As String = eventdate
                                 Dim ename As String = passdata(d - 3)
 
@@ -493,7 +493,7 @@ Public Class Form1
                                 total = DateDiff(DateInterval.Day, fdate, eventdue)
 
                             End If
-                            If Val(total) >= 0 Then
+                            If total >= 0 Then
                                 Dim edate As String = cday & "/" & cmonth & "/" & fyear
                                 Dim ename As String = passdata(d - 3)
                                 Dim ndate As Integer = Val(fyear) - Val(cyear)
@@ -572,7 +572,7 @@ Public Class Form1
                                     Dim fdate As Date = CDate(fday & " " & MonthName(fmonth) & ", " & fyear)
                                     total = DateDiff(DateInterval.Day, fdate, eventdue)
                                 End If
-                                If Val(total) >= 0 Then
+                                If total >= 0 Then
                                     Dim edate As String = eventdate
                                     Dim ename As String = passdata(d - 3)
 
@@ -625,7 +625,7 @@ Public Class Form1
                                     total = DateDiff(DateInterval.Day, fdate, eventdue)
 
                                 End If
-                                If Val(total) >= 0 Then
+                                If total >= 0 Then
                                     Dim edate As String = cday & "/" & cmonth & "/" & fyear
                                     Dim ename As String = passdata(d - 3)
                                     Dim ndate As Integer = Val(fyear) - Val(cyear)
@@ -704,7 +704,7 @@ Public Class Form1
                                     Dim fdate As Date = CDate(fday & " " & MonthName(fmonth) & ", " & fyear)
                                     total = DateDiff(DateInterval.Day, fdate, eventdue)
                                 End If
-                                If Val(total) >= 0 Then
+                                If total >= 0 Then
                                     Dim edate As String = eventdate
                                     Dim ename As String = passdata(d - 3)
 
@@ -757,7 +757,7 @@ Public Class Form1
                                     total = DateDiff(DateInterval.Day, fdate, eventdue)
 
                                 End If
-                                If Val(total) >= 0 Then
+                                If total >= 0 Then
                                     Dim edate As String = cday & "/" & cmonth & "/" & fyear
                                     Dim ename As String = passdata(d - 3)
                                     Dim ndate As Integer = Val(fyear) - Val(cyear)
@@ -839,7 +839,7 @@ Public Class Form1
                                     Dim fdate As Date = CDate(fday & " " & MonthName(fmonth) & ", " & fyear)
                                     total = DateDiff(DateInterval.Day, fdate, eventdue)
                                 End If
-                                If Val(total) >= 0 Then
+                                If total >= 0 Then
                                     Dim edate As String = eventdate
                                     Dim ename As String = passdata(d - 3)
 
@@ -892,7 +892,7 @@ Public Class Form1
                                     total = DateDiff(DateInterval.Day, fdate, eventdue)
 
                                 End If
-                                If Val(total) >= 0 Then
+                                If total >= 0 Then
                                     Dim edate As String = cday & "/" & cmonth & "/" & fyear
                                     Dim ename As String = passdata(d - 3)
                                     Dim ndate As Integer = Val(fyear) - Val(cyear)
