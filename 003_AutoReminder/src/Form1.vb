@@ -32,13 +32,13 @@ Public Class Form1
                 ' count.
                 If dates(place) = "F" Then
                     'check if it is in the float check, compare eithinf
-                    Dim monthdiff As Integer = -1
+                    Dim daydiff As Integer = -1
                     Dim datestr As String = dates(place - 4)
-                    Dim dateexp As Date
+                    Dim todaydate As Date
 
                     If datestr <> "" Then
                         Dim datestrnew As String
-                        Dim todayformat As Date
+                        Dim dateexp As Date
 
 
                         Dim daynow As String = Mid(today, 1, 2)
@@ -50,40 +50,40 @@ Public Class Form1
                         Dim day As String = Mid(datestr, 1, 2)
 
                         datestrnew = day & " " & MonthName(month) & ", " & year
-                        todayformat = datestrnew
+                        dateexp = datestrnew
 
                         'get todays date
                         datestrnew = daynow & " " & MonthName(monthnow) & ", " & yearnow
-                        dateexp = datestrnew
+                        todaydate = datestrnew
                         ' This gives the days from today until the event, positive in the future.
                         ' For example, today 20/12/2024 and event 05/01/2025 gives 16.
-                        monthdiff = DateDiff(DateInterval.Day, dateexp, todayformat)
+                        daydiff = DateDiff(DateInterval.Day, todaydate, dateexp)
                     End If
 
                     ' A threshold of -1 means dismissed. The difference is never below 0 when a
                     ' reminder shows, so nothing appears until the threshold is reset.
-                    If Val(monthdiff) <= Val(dates(place - 2)) Then
+                    If Val(daydiff) <= Val(dates(place - 2)) Then
                         'reminder
-                        If Val(monthdiff) >= 0 Then
+                        If Val(daydiff) >= 0 Then
                             Dim dateexpreal As String = datestr
                             Dim dateexpname As String
                             Dim says As Boolean = False
 
                             dateexpname = dates(place - 3)
 
-                            If monthdiff = 0 Then
+                            If daydiff = 0 Then
                                 MsgBox(dateexpname & " is today", MsgBoxStyle.OkOnly, "Auto Reminder")
                                 dates(place - 2) = "-1"
                                 modif = True
                                 says = True
-                           ElseIf monthdiff = 1 Then
-                                Dialog1.messagelabel.Text = dateexpname & " is on " & dateexpreal & " there is " & monthdiff & " day to go"
+                           ElseIf daydiff = 1 Then
+                                Dialog1.messagelabel.Text = dateexpname & " is on " & dateexpreal & " there is " & daydiff & " day to go"
                                 ' The snooze defaults to one day less, so the reminder comes back
                                 ' on the next run.
-                                Dialog1.numberselecter.Value = monthdiff - 1
+                                Dialog1.numberselecter.Value = daydiff - 1
                             Else
-                                Dialog1.messagelabel.Text = dateexpname & " is on " & dateexpreal & " there are " & monthdiff & " days to go"
-                                Dialog1.numberselecter.Value = monthdiff - 1
+                                Dialog1.messagelabel.Text = dateexpname & " is on " & dateexpreal & " there are " & daydiff & " days to go"
+                                Dialog1.numberselecter.Value = daydiff - 1
                             End If
 
                             If says = False Then
@@ -108,14 +108,14 @@ Public Class Form1
                                     modif = True
                                 End If
                             End If
-                        ElseIf monthdiff < -1 Then
+                        ElseIf daydiff < -1 Then
                             'change dates as passed
                             modif = True
                             ' Once the date is over a day past, the threshold returns to its reset
                             ' value.
                             dates(place - 2) = dates(place - 1)
                         End If
-                    ElseIf monthdiff > 300 Then
+                    ElseIf daydiff > 300 Then
                         'change date assume new year
                         modif = True
                         ' When more than 300 days remain, the last occurrence has gone by, so a
@@ -124,20 +124,20 @@ Public Class Form1
                     End If
                 Else
                     'if it is not in the float check, compare here
-                    Dim detail As String = ""
+                    Dim nextyear As String = ""
                     Dim datestr As String = dates(place - 4)
                     Dim dateexpreal As String = ""
                     Dim dateexpmonth As String = ""
                     Dim dateexpday As String = ""
                     Dim dateexpyear As String = ""
-                    Dim monthdiff As Integer = -1
+                    Dim daydiff As Integer = -1
 
                     If datestr <> "" Then
                         Dim todayday As String = Mid(today, 1, 2)
                         Dim todaymonth As String = Mid(today, 4, 2)
                         Dim todayyear As String = Mid(today, 7, 4)
-                        Dim todayformat As Date
                         Dim dateexp As Date
+                        Dim todaydate As Date
                         Dim datestrnew As String
 
 
@@ -151,76 +151,76 @@ Public Class Form1
                         ' same day stays in this year and gives 0. A stored year still to come is
                         ' the first occurrence.
                         If todaymonth > dateexpmonth Then
-                            detail = Val(todayyear) + 1
+                            nextyear = Val(todayyear) + 1
                         ElseIf todaymonth = dateexpmonth And todayday > dateexpday Then
-                            detail = Val(todayyear) + 1
+                            nextyear = Val(todayyear) + 1
                         Else
-                            detail = todayyear
+                            nextyear = todayyear
                         End If
-                        If Val(dateexpyear) > Val(detail) Then detail = dateexpyear
+                        If Val(dateexpyear) > Val(nextyear) Then nextyear = dateexpyear
 
                         'exp date change, by whole years, so 29 February falls on the 28th in a
                         'year without a 29th
                         datestrnew = dateexpday & " " & MonthName(dateexpmonth) & ", " & dateexpyear
-                        todayformat = DateAdd(DateInterval.Year, Val(detail) - Val(dateexpyear), CDate(datestrnew))
+                        dateexp = DateAdd(DateInterval.Year, Val(nextyear) - Val(dateexpyear), CDate(datestrnew))
 
                         'get todays date
                         datestrnew = todayday & " " & MonthName(todaymonth) & ", " & todayyear
-                        dateexp = datestrnew
-                        monthdiff = DateDiff(DateInterval.Day, dateexp, todayformat)
+                        todaydate = datestrnew
+                        daydiff = DateDiff(DateInterval.Day, todaydate, dateexp)
                     End If
 
                     'do the calc
-                    If Val(monthdiff) <= Val(dates(place - 2)) Then
+                    If Val(daydiff) <= Val(dates(place - 2)) Then
                         'reminder
-                        If Val(monthdiff) >= 0 Then
-                            dateexpreal = dateexpday & "/" & dateexpmonth & "/" & detail
+                        If Val(daydiff) >= 0 Then
+                            dateexpreal = dateexpday & "/" & dateexpmonth & "/" & nextyear
                             Dim dateexpname As String
-                            Dim moduled As Integer
+                            Dim anniversary As Integer
 
                             dateexpname = dates(place - 3)
                             ' This is the count of years since the stored year. For example, today
-                            ' 20/12/2024 and event 05/01/2000 gives detail 2025, moduled 25,
+                            ' 20/12/2024 and event 05/01/2000 gives nextyear 2025, anniversary 25,
                             ' "25th" and 16 days to go. When it is 0, the message has no ordinal.
-                            moduled = Val(detail) - Val(dateexpyear)
-                            Dim moduledtext As String
+                            anniversary = Val(nextyear) - Val(dateexpyear)
+                            Dim anniversarytext As String
 
-                            If moduled = 0 Then
-                                moduledtext = ""
+                            If anniversary = 0 Then
+                                anniversarytext = ""
                             Else
-                                moduledtext = returnend(moduled)
+                                anniversarytext = returnend(anniversary)
                             End If
 
                             Dim says As Boolean = False
 
-                            If moduledtext = "" Then
-                                If monthdiff = 0 Then
+                            If anniversarytext = "" Then
+                                If daydiff = 0 Then
                                     MsgBox(dateexpname & " is today", MsgBoxStyle.OkOnly, "Auto Reminder")
                                     dates(place - 2) = "-1"
                                     modif = True
                                     says = True
-                                ElseIf monthdiff = 1 Then
-                                    Dialog1.messagelabel.Text = dateexpname & " is on " & dateexpreal & " there is " & monthdiff & " day to go"
-                                    Dialog1.numberselecter.Value = monthdiff - 1
+                                ElseIf daydiff = 1 Then
+                                    Dialog1.messagelabel.Text = dateexpname & " is on " & dateexpreal & " there is " & daydiff & " day to go"
+                                    Dialog1.numberselecter.Value = daydiff - 1
                                 Else
-                                    Dialog1.messagelabel.Text = dateexpname & " is on " & dateexpreal & " there are " & monthdiff & " days to go"
-                                    Dialog1.numberselecter.Value = monthdiff - 1
+                                    Dialog1.messagelabel.Text = dateexpname & " is on " & dateexpreal & " there are " & daydiff & " days to go"
+                                    Dialog1.numberselecter.Value = daydiff - 1
                                 End If
                             Else
-                                If monthdiff = 0 Then
-                                    MsgBox("The " & moduledtext & " event of " & dateexpname & " is today", MsgBoxStyle.OkOnly, _
+                                If daydiff = 0 Then
+                                    MsgBox("The " & anniversarytext & " event of " & dateexpname & " is today", MsgBoxStyle.OkOnly, _
                                            "Auto Reminder")
                                     says = True
                                     dates(place - 2) = "-1"
                                     modif = True
-                                ElseIf monthdiff = 1 Then
-                                    Dialog1.messagelabel.Text = "The " & moduledtext & " event of " & dateexpname & " is on " & _
-                                    dateexpreal & " there is " & monthdiff & " day to go"
-                                    Dialog1.numberselecter.Value = monthdiff - 1
+                                ElseIf daydiff = 1 Then
+                                    Dialog1.messagelabel.Text = "The " & anniversarytext & " event of " & dateexpname & " is on " & _
+                                    dateexpreal & " there is " & daydiff & " day to go"
+                                    Dialog1.numberselecter.Value = daydiff - 1
                                 Else
-                                    Dialog1.messagelabel.Text = "The " & moduledtext & " event of " & dateexpname & " is on " & _
-                                                                dateexpreal & " there are " & monthdiff & " days to go"
-                                    Dialog1.numberselecter.Value = monthdiff - 1
+                                    Dialog1.messagelabel.Text = "The " & anniversarytext & " event of " & dateexpname & " is on " & _
+                                                                dateexpreal & " there are " & daydiff & " days to go"
+                                    Dialog1.numberselecter.Value = daydiff - 1
                                 End If
                             End If
 
@@ -240,14 +240,14 @@ Public Class Form1
                                     modif = True
                                 End If
                             End If
-                        ElseIf monthdiff < -1 Then
+                        ElseIf daydiff < -1 Then
                             'change the date in future
                             modif = True
                             ' Yearly dates are always rolled forward, so a reset normally comes
                             ' through the "more than 300 days" path instead.
                             dates(place - 2) = dates(place - 1)
                         End If
-                    ElseIf monthdiff > 300 Then
+                    ElseIf daydiff > 300 Then
                         'change date assume new year
                         modif = True
                         dates(place - 2) = dates(place - 1)
