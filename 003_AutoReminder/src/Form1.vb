@@ -37,7 +37,6 @@ Public Class Form1
                     Dim todaydate As Date
 
                     If datestr <> "" Then
-                        Dim datestrnew As String
                         Dim dateexp As Date
 
 
@@ -49,12 +48,10 @@ Public Class Form1
                         Dim month As String = Mid(datestr, 4, 2)
                         Dim day As String = Mid(datestr, 1, 2)
 
-                        datestrnew = day & " " & MonthName(month) & ", " & year
-                        dateexp = datestrnew
+                        dateexp = day & " " & MonthName(month) & ", " & year
 
                         'get todays date
-                        datestrnew = daynow & " " & MonthName(monthnow) & ", " & yearnow
-                        todaydate = datestrnew
+                        todaydate = daynow & " " & MonthName(monthnow) & ", " & yearnow
                         ' This gives the days from today until the event, positive in the future.
                         ' For example, today 20/12/2024 and event 05/01/2025 gives 16.
                         daydiff = DateDiff(DateInterval.Day, todaydate, dateexp)
@@ -62,9 +59,9 @@ Public Class Form1
 
                     ' A threshold of -1 means dismissed. The difference is never below 0 when a
                     ' reminder shows, so nothing appears until the threshold is reset.
-                    If Val(daydiff) <= Val(dates(place - 2)) Then
+                    If daydiff <= Val(dates(place - 2)) Then
                         'reminder
-                        If Val(daydiff) >= 0 Then
+                        If daydiff >= 0 Then
                             Dim dateexpreal As String = datestr
                             Dim dateexpname As String
                             Dim says As Boolean = False
@@ -138,7 +135,6 @@ Public Class Form1
                         Dim todayyear As String = Mid(today, 7, 4)
                         Dim dateexp As Date
                         Dim todaydate As Date
-                        Dim datestrnew As String
 
 
                         'get exp date
@@ -161,19 +157,17 @@ Public Class Form1
 
                         'exp date change, by whole years, so 29 February falls on the 28th in a
                         'year without a 29th
-                        datestrnew = dateexpday & " " & MonthName(dateexpmonth) & ", " & dateexpyear
-                        dateexp = DateAdd(DateInterval.Year, Val(nextyear) - Val(dateexpyear), CDate(datestrnew))
+                        dateexp = DateAdd(DateInterval.Year, Val(nextyear) - Val(dateexpyear), CDate(dateexpday & " " & MonthName(dateexpmonth) & ", " & dateexpyear))
 
                         'get todays date
-                        datestrnew = todayday & " " & MonthName(todaymonth) & ", " & todayyear
-                        todaydate = datestrnew
+                        todaydate = todayday & " " & MonthName(todaymonth) & ", " & todayyear
                         daydiff = DateDiff(DateInterval.Day, todaydate, dateexp)
                     End If
 
                     'do the calc
-                    If Val(daydiff) <= Val(dates(place - 2)) Then
+                    If daydiff <= Val(dates(place - 2)) Then
                         'reminder
-                        If Val(daydiff) >= 0 Then
+                        If daydiff >= 0 Then
                             dateexpreal = dateexpday & "/" & dateexpmonth & "/" & nextyear
                             Dim dateexpname As String
                             Dim anniversary As Integer
